@@ -1,0 +1,70 @@
+Public Class Form2
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Me.Close()
+    End Sub
+
+    Private Sub Combo2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo2.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub Combo2_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Combo2.KeyPress
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(Keys.Back) Then
+            e.Handled = False
+        Else
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Handles both page options; the range box is editable only while Option3 is checked.
+    ''' </summary>
+    Private Sub Option1_CheckedChanged(sender As Object, e As EventArgs) Handles Option1.CheckedChanged, Option3.CheckedChanged
+        If Option3.Checked = True Then
+            Text1.Enabled = True
+        Else
+            Text1.Enabled = False
+        End If
+    End Sub
+
+    Private Sub VScroll1_ValueChanged(sender As Object, e As EventArgs) Handles VScroll1.ValueChanged
+        ' The bar runs from -10000 to -1 and is negated, so Text2 shows 1 to 10000 and scrolling
+        ' up raises the count.
+        Text2.Text = -VScroll1.Value
+    End Sub
+
+    Private Sub Text2_TextChanged(sender As Object, e As EventArgs) Handles Text2.TextChanged
+        ' Empty, zero, non-numeric or over-10000 text raises an error here (the bar rejects values
+        ' outside its range) and lands on 1.
+        On Error GoTo L0
+        If Text2.Text = 0 Or Text2.Text = "" Then
+            Text2.Text = 1
+        End If
+        VScroll1.Value = -Val(Text2.Text)
+        Exit Sub
+L0:
+        Text2.Text = 1
+    End Sub
+
+    Private Sub Text1_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Text1.KeyPress
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(Keys.Back) Or e.KeyChar = "," Or e.KeyChar = "-" Then
+            ' A comma or dash is refused only as the first character; later repeated separators
+            ' still pass.
+            If (e.KeyChar = "," Or e.KeyChar = "-") And Text1.Text = "" Then
+                e.Handled = True
+            Else
+                e.Handled = False
+            End If
+        Else
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub Text2_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Text2.KeyPress
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(Keys.Back) Then
+            e.Handled = False
+        Else
+            e.Handled = True
+        End If
+    End Sub
+End Class
