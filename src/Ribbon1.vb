@@ -82,6 +82,73 @@ fin:
         MsgBox("错误：未找到输入框！", vbOKOnly, "公文助手")
     End Sub
 
+    ' Buttons 4 to 7 and 15 are joined to their handlers with AddHandler in Sub New, so they
+    ' have no Handles clause.
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
+        ' The letterhead is the document's red text: one click hides it, the next shows it again.
+        On Error GoTo fin
+        Dim para As Word.Paragraph
+        For Each para In wordApp.ActiveDocument.Paragraphs
+            With para.Range.Font
+                If .Color = Word.WdColor.wdColorRed Then
+                    .Hidden = Not .Hidden
+                End If
+            End With
+        Next
+fin:
+    End Sub
+
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
+        ' A page's number stands in the footer of its section.
+        On Error GoTo fin
+        Dim sec As Long
+        sec = SectionNumber(wordApp.Selection.Information(Word.WdInformation.wdActiveEndPageNumber))
+        With wordApp.ActiveDocument.Sections(sec).Footers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Range.Font
+            .Hidden = Not .Hidden
+        End With
+fin:
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
+        ' Two breaks make a section of its own between them; the cursor moves back into it, so
+        ' only that page turns landscape.
+        On Error GoTo fin
+        With wordApp.Selection
+            .InsertBreak(Word.WdBreakType.wdSectionBreakNextPage)
+            .InsertBreak(Word.WdBreakType.wdSectionBreakNextPage)
+            .MoveLeft(Word.WdUnits.wdCharacter, 1)
+            .PageSetup.Orientation = Word.WdOrientation.wdOrientLandscape
+        End With
+fin:
+    End Sub
+
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
+        ' The lines are known by their names, so the next click finds and deletes them.
+        On Error GoTo fin
+        Dim i As Integer
+        Dim found As Boolean
+        Dim x1, y1, x2, y2 As Single
+        With wordApp.ActiveDocument
+            For i = .Shapes.Count To 1 Step -1
+                If .Shapes(i).Name Like "定位线*" Then
+                    .Shapes(i).Delete()
+                    found = True
+                End If
+            Next
+            If found Then Exit Sub
+            ' The four edges of the text area.
+            x1 = .PageSetup.LeftMargin
+            y1 = .PageSetup.TopMargin
+            x2 = .PageSetup.PageWidth - .PageSetup.RightMargin
+            y2 = .PageSetup.PageHeight - .PageSetup.BottomMargin
+            .Shapes.AddLine(x1, y1, x2, y1).Name = "定位线1"
+            .Shapes.AddLine(x2, y1, x2, y2).Name = "定位线2"
+            .Shapes.AddLine(x1, y2, x2, y2).Name = "定位线3"
+            .Shapes.AddLine(x1, y1, x1, y2).Name = "定位线4"
+        End With
+fin:
+    End Sub
+
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Button8.Click
         ' Any error ends the handler silently; properties set before it stay applied.
         On Error GoTo fin
@@ -312,5 +379,15 @@ fin:
             .LineSpacingRule = Word.WdLineSpacing.wdLineSpaceExactly
             .LineSpacing = .LineSpacing - 1
         End With
+    End Sub
+
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
+        ' The header line is the bottom border of the header's paragraph.
+        On Error GoTo fin
+        Dim sec As Word.Section
+        For Each sec In wordApp.ActiveDocument.Sections
+            sec.Headers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Range.ParagraphFormat.Borders(Word.WdBorderType.wdBorderBottom).LineStyle = Word.WdLineStyle.wdLineStyleNone
+        Next
+fin:
     End Sub
 End Class
