@@ -1,4 +1,43 @@
+Imports Word = Microsoft.Office.Interop.Word
+
 Public Class Form2
+
+    ''' <summary>
+    ''' The running Word, reached as Ribbon1 reaches it.
+    ''' </summary>
+    Dim wordApp As Word.Application = GetObject(, "Word.Application")
+
+    ''' <summary>
+    ''' Writes the prefix and the start number plus Index into the range, zero-padded to as many
+    ''' digits as the start number has, in the chosen colour; the range then covers the number.
+    ''' </summary>
+    Private Sub WriteNumber(ByVal rng As Word.Range, ByVal Index As Integer)
+        rng.Text = Combo1.Text & Format(Val(Combo2.Text) + Index, New String("0", Len(Combo2.Text)))
+        If Option5.Checked = True Then
+            rng.Font.Color = Word.WdColor.wdColorRed
+        Else
+            rng.Font.Color = Word.WdColor.wdColorBlack
+        End If
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        WriteNumber(wordApp.Selection.Range, 0)
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim rng As Word.Range
+        Dim i As Integer
+        rng = wordApp.Selection.Range
+        ' Each copy's number replaces the one before in the same place.
+        For i = 0 To Val(Text2.Text) - 1
+            WriteNumber(rng, i)
+            If Option3.Checked = True Then
+                wordApp.ActiveDocument.PrintOut(Range:=Word.WdPrintOutRange.wdPrintRangeOfPages, Pages:=Text1.Text)
+            Else
+                wordApp.ActiveDocument.PrintOut()
+            End If
+        Next
+    End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Me.Close()
