@@ -4,13 +4,11 @@
 ' button of that label. While a click has left a form open, the arguments go to that form: Name=text
 ' types into the control Name, a bare Name clicks it. At the end, a form still open runs until it is
 ' closed, and the document is printed.
-Imports System.Reflection
-Imports System.Windows.Forms
 Imports Microsoft.Office.Tools.Ribbon
 Imports Word = Microsoft.Office.Interop.Word
 
 Public Module Host
-    Private ReadOnly Ribbons As New List(Of RibbonBase)
+    Public ReadOnly Ribbons As New List(Of RibbonBase)
 
     ''' <summary>Word.exe ADDIN.dll DOCUMENT.txt [N | red | label | Name=text | Name] ...</summary>
     Public Sub Main(ByVal args As String())

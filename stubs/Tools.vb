@@ -1,7 +1,6 @@
 ' Stand-in for Word's Office runtime for add-ins (Microsoft.Office.Tools), which is not to be had
 ' here: the add-in's base class, the factories and the ribbon's tab, groups and buttons, with only
 ' the members that the add-in uses.
-Imports System.ComponentModel
 Imports Microsoft.Office.Tools.Ribbon
 
 Namespace Microsoft.Office.Tools

@@ -2,7 +2,6 @@
 ' document with only the members that the add-in calls, and Word's own enum values. Paragraphs
 ' (text, font, paragraph format) stand in sections (page setup, header, footer), each section one
 ' page; positions count each paragraph's text and its mark, as Word's do.
-Imports System.Runtime.InteropServices
 
 Namespace Microsoft.Office.Interop.Word
 
