@@ -75,6 +75,7 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
+        ''' <summary>The one window: what the add-in asks of it, its Selection, is the application's.</summary>
         Public ReadOnly Property ActiveWindow As Application
             Get
                 Return Me
@@ -263,7 +264,10 @@ Namespace Microsoft.Office.Interop.Word
             Return Story.Where(Function(p) p.Start < Math.Max([End], Start + 1) AndAlso p.Start + p.Text.Length + 1 > Start).ToList()
         End Function
 
-        ''' <summary>A size that differs across the range reads as 9999999 (wdUndefined).</summary>
+        ''' <summary>
+        ''' The font of the range's first paragraph; across paragraphs, a size that differs reads as
+        ''' 9999999 (wdUndefined).
+        ''' </summary>
         Public ReadOnly Property Font As Font
             Get
                 Dim ps = Paragraphs()
