@@ -3,9 +3,9 @@ Imports Word = Microsoft.Office.Interop.Word
 Public Class Form2
 
     ''' <summary>
-    ''' The running Word, reached as Ribbon1 reaches it.
+    ''' The Word that loaded the add-in, as Ribbon1 reaches it.
     ''' </summary>
-    Dim wordApp As Word.Application = GetObject(, "Word.Application")
+    Dim wordApp As Word.Application = Globals.ThisAddIn.Application
 
     ''' <summary>
     ''' Writes the prefix and the start number plus Index into the range, zero-padded to as many

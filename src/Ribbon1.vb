@@ -52,9 +52,8 @@ Partial Public Class Ribbon1
     End Function
 
     Private Sub Ribbon1_Load(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonUIEventArgs) Handles MyBase.Load
-        ' This attaches to a running Word instance through COM; every handler acts on its
-        ' selection.
-        wordApp = GetObject(, "Word.Application")
+        ' This is the Word that loaded the add-in; every handler acts on its selection.
+        wordApp = Globals.ThisAddIn.Application
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Button1.Click

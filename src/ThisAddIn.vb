@@ -1,11 +1,16 @@
 ''' <summary>
-''' The add-in's entry class, which Word's Office runtime creates with its factory.
+''' The add-in's entry class, which Word's Office runtime creates with its factory and the Word
+''' that loads it.
 ''' </summary>
 Public Class ThisAddIn
     Inherits Microsoft.Office.Tools.AddInBase
 
-    Public Sub New(ByVal factory As Microsoft.Office.Tools.Word.ApplicationFactory)
+    Friend Application As Microsoft.Office.Interop.Word.Application
+
+    Public Sub New(ByVal factory As Microsoft.Office.Tools.Word.ApplicationFactory, ByVal application As Microsoft.Office.Interop.Word.Application)
         Globals.Factory = factory
+        Globals.ThisAddIn = Me
+        Me.Application = application
     End Sub
 
     Protected Overrides Function CreateRibbonObjects() As Microsoft.Office.Tools.Ribbon.RibbonBase()
@@ -15,4 +20,5 @@ End Class
 
 Friend NotInheritable Class Globals
     Friend Shared Property Factory As Microsoft.Office.Tools.Word.ApplicationFactory
+    Friend Shared Property ThisAddIn As ThisAddIn
 End Class

@@ -9,6 +9,8 @@ Imports Word = Microsoft.Office.Interop.Word
 
 Public Module Host
     Public ReadOnly Ribbons As New List(Of RibbonBase)
+    ''' <summary>This Word, which hands itself to the add-in that it loads.</summary>
+    Public ReadOnly Running As New Word.Application
 
     ''' <summary>Word.exe ADDIN.dll DOCUMENT.txt [N | red | label | Name=text | Name] ...</summary>
     Public Sub Main(ByVal args As String())
@@ -24,13 +26,13 @@ Public Module Host
     End Sub
 
     Public Sub Open(ByVal FileName As String)
-        Word.Application.Document = New Word.Document(IO.File.ReadAllLines(FileName))
+        Running.Document = New Word.Document(IO.File.ReadAllLines(FileName))
     End Sub
 
-    ''' <summary>Creates the add-in's entry class with the runtime's factory, takes its ribbons and raises their Load.</summary>
+    ''' <summary>Creates the add-in's entry class with the runtime's factory and this Word, takes its ribbons and raises their Load.</summary>
     Public Sub LoadAddIn(ByVal FileName As String)
         Dim entry = Assembly.LoadFrom(FileName).GetTypes().First(Function(t) t.IsSubclassOf(GetType(Microsoft.Office.Tools.AddInBase)))
-        Dim addIn As Microsoft.Office.Tools.AddInBase = Activator.CreateInstance(entry, New Microsoft.Office.Tools.Word.ApplicationFactory)
+        Dim addIn As Microsoft.Office.Tools.AddInBase = Activator.CreateInstance(entry, New Microsoft.Office.Tools.Word.ApplicationFactory, Running)
         Ribbons.Clear()
         Ribbons.AddRange(addIn.Ribbons())
         For Each ribbon In Ribbons
@@ -39,7 +41,7 @@ Public Module Host
     End Sub
 
     Public Sub Act(ByVal Arg As String)
-        Dim doc = Word.Application.Document
+        Dim doc = Running.Document
         If Application.OpenForms.Count > 0 Then
             Dim parts = Arg.Split({"="c}, 2)
             Dim control As Object = Application.OpenForms(Application.OpenForms.Count - 1).Controls.Find(parts(0), True)(0)
@@ -56,7 +58,7 @@ Public Module Host
     ''' <summary>Each section's orientation, header line and footer; each paragraph; the shapes.</summary>
     Public Function Describe() As String
         Dim text As New Text.StringBuilder
-        Dim doc = Word.Application.Document
+        Dim doc = Running.Document
         For Each sec In doc.SectionList
             text.AppendFormat("section {0}: {1}, header line {2}, footer {3}", sec.Index, sec.PageSetup.Orientation,
                               sec.Header.Range.ParagraphFormat.Borders(Word.WdBorderType.wdBorderBottom).LineStyle,

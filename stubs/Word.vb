@@ -58,10 +58,9 @@ Namespace Microsoft.Office.Interop.Word
         wdEmphasisMarkNone = 0
     End Enum
 
-    ''' <summary>The one running Word: every instance shares its document.</summary>
-    <ComVisible(True), ProgId("Word.Application")>
+    ''' <summary>A running Word, with its own document.</summary>
     Public Class Application
-        Friend Shared Document As Document
+        Friend Document As Document
 
         Public ReadOnly Property ActiveDocument As Document
             Get

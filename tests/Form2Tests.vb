@@ -20,7 +20,7 @@ Public Class Form2Tests
     <Fact>
     Public Sub NumberOnlyWritesTheFirstNumberAndPrintsNothing()
         Assert.Equal("", Dialog("正文", "Combo1=No.", "Button1", "Button3"))
-        Dim doc = New Microsoft.Office.Interop.Word.Application().ActiveDocument
+        Dim doc = Host.Running.ActiveDocument
         Assert.Equal("No.000001正文" & vbCr, doc.Paragraphs(1).Range.Text)
         Assert.Equal(Microsoft.Office.Interop.Word.WdColor.wdColorBlack, doc.Paragraphs(1).Range.Font.Color)
     End Sub

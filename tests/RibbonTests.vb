@@ -17,7 +17,7 @@ Public Class RibbonTests
         File.WriteAllLines(Path.Combine(dir, "doc.txt"), lines)
         Host.Open(Path.Combine(dir, "doc.txt"))
         Host.LoadAddIn(GetType(ThisAddIn).Assembly.Location)
-        Return New Word.Application().ActiveDocument
+        Return Host.Running.ActiveDocument
     End Function
 
     <Fact>
