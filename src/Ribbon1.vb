@@ -364,20 +364,28 @@ fin:
     End Sub
 
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Button13.Click
-        With wordApp.Selection.ParagraphFormat
-            ' The rule is switched to exact first, so each click changes the spacing by one point,
-            ' e.g. 28 to 29.
-            .LineSpacingRule = Word.WdLineSpacing.wdLineSpaceExactly
-            .LineSpacing = .LineSpacing + 1
-        End With
+        ' Each paragraph of the selection is changed from its own spacing, as a selection across
+        ' spacings reads as undefined.
+        Dim para As Word.Paragraph
+        For Each para In wordApp.Selection.Paragraphs
+            With para.Format
+                ' The rule is switched to exact first, so each click changes the spacing by one point,
+                ' e.g. 28 to 29.
+                .LineSpacingRule = Word.WdLineSpacing.wdLineSpaceExactly
+                .LineSpacing = .LineSpacing + 1
+            End With
+        Next
     End Sub
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Button14.Click
-        With wordApp.Selection.ParagraphFormat
-            ' One point less per click, e.g. 29 to 28.
-            .LineSpacingRule = Word.WdLineSpacing.wdLineSpaceExactly
-            .LineSpacing = .LineSpacing - 1
-        End With
+        Dim para As Word.Paragraph
+        For Each para In wordApp.Selection.Paragraphs
+            With para.Format
+                ' One point less per click, e.g. 29 to 28.
+                .LineSpacingRule = Word.WdLineSpacing.wdLineSpaceExactly
+                .LineSpacing = .LineSpacing - 1
+            End With
+        Next
     End Sub
 
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)

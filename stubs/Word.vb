@@ -339,6 +339,12 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
+        Public ReadOnly Property Paragraphs As Items(Of Paragraph)
+            Get
+                Return New Items(Of Paragraph)(Range.Paragraphs())
+            End Get
+        End Property
+
         Public ReadOnly Property PageSetup As PageSetup
             Get
                 Return Range.Sections(1).PageSetup
