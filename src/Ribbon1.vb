@@ -343,9 +343,9 @@ fin:
         Dim rng As Word.Range
         Dim fsize As Integer
         rng = wordApp.Selection.Range
-        ' Unit 4 is a paragraph, so the range start moves back to a paragraph start and the size
-        ' is read from text before the cursor as well.
-        rng.MoveStart(4, -1)
+        ' The range start moves back to a paragraph start, so the size is read from text before
+        ' the cursor as well.
+        rng.MoveStart(Word.WdUnits.wdParagraph, -1)
         ' When the range mixes font sizes, Word reports an undefined size larger than 16, which
         ' takes the 19 point branch.
         fsize = rng.Font.Size
