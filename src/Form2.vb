@@ -75,13 +75,13 @@ Public Class Form2
     Private Sub Text2_TextChanged(sender As Object, e As EventArgs) Handles Text2.TextChanged
         ' Empty, zero, non-numeric or over-10000 text raises an error here (the bar rejects values
         ' outside its range) and lands on 1.
-        On Error GoTo L0
+        On Error GoTo fin
         If Text2.Text = 0 Or Text2.Text = "" Then
             Text2.Text = 1
         End If
         VScroll1.Value = -Val(Text2.Text)
         Exit Sub
-L0:
+fin:
         Text2.Text = 1
     End Sub
 
