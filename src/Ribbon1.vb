@@ -59,15 +59,13 @@ Partial Public Class Ribbon1
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Button1.Click
         ' A failed launch, such as a missing program file, is ignored without a message.
         On Error GoTo fin
-        Dim Success As Integer
-        Success = Shell("C:\Program Files\Common Files\ixmedex\ixmedex.exe", AppWinStyle.NormalFocus)
+        Shell("C:\Program Files\Common Files\ixmedex\ixmedex.exe", AppWinStyle.NormalFocus)
 fin:
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Button2.Click
         On Error GoTo fin
-        Dim Success As Integer
-        Success = Shell("C:\Program Files\Common Files\ixmedex\GongWen_pdf417.exe", AppWinStyle.NormalFocus)
+        Shell("C:\Program Files\Common Files\ixmedex\GongWen_pdf417.exe", AppWinStyle.NormalFocus)
 fin:
     End Sub
 
